@@ -231,25 +231,25 @@ Partial Public Class Form1
 #Region "HTMLED ACTIVEX CONTROL EVENTS"
 
 
-    Private Sub AxHTMLed1_FTPError(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPErrorEvent)
+    Private Sub AxHTMLed1_FTPError(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPErrorEvent) Handles AxHTMLed1.FTPError
         ' the events are defined in the htmled.idl file
         ' you'll probably want to override these evnets to notify users of signficant events, like when a transfer fails or completes
         addMessage("FTP Error : " + e.errDesc)
     End Sub
 
-    Private Sub AxHTMLed1_FTPSuccess(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPSuccessEvent)
+    Private Sub AxHTMLed1_FTPSuccess(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPSuccessEvent) Handles AxHTMLed1.FTPSuccess
         addMessage("FTP Event : " + e.message)
     End Sub
 
-    Private Sub AxHTMLed1_FTPTransferProgress(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPTransferProgressEvent)
+    Private Sub AxHTMLed1_FTPTransferProgress(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_FTPTransferProgressEvent) Handles AxHTMLed1.FTPTransferProgress
         addMessage("FTP Transfer Progress : " + e.currentBytes.ToString + " of " + e.totalBytes.ToString)
     End Sub
 
-    Private Sub AxHTMLed1_ToolButtonClick(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_ToolButtonClickEvent)
+    Private Sub AxHTMLed1_ToolButtonClick(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_ToolButtonClickEvent) Handles AxHTMLed1.ToolButtonClick
         addMessage("Toolbar button Clicked : " + e.buttonName)
     End Sub
 
-    Private Sub AxHTMLed1_SpellCheckComplete(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_SpellCheckCompleteEvent)
+    Private Sub AxHTMLed1_SpellCheckComplete(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_SpellCheckCompleteEvent) Handles AxHTMLed1.SpellCheckComplete
         If e.cancelled Then
             addMessage("Spell Check Completed : User Clicked Cancel")
         Else
@@ -257,7 +257,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub AxHTMLed1_SpellCheckWord(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_SpellCheckWordEvent)
+    Private Sub AxHTMLed1_SpellCheckWord(ByVal sender As Object, ByVal e As AxrmpHTML.__HTMLed_SpellCheckWordEvent) Handles AxHTMLed1.SpellCheckWord
         addMessage("Spelling check for word : " + e.oldWord)
     End Sub
 
