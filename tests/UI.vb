@@ -40,8 +40,9 @@ Module UI
                 End Using
             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
+        thread.IsBackground = True
         thread.Start()
-        thread.Join()
+        If Not thread.Join(60000) Then Throw New TimeoutException("A box or dialog is still open after: " & String.Join(", ", Shown))
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
@@ -51,7 +52,7 @@ Module UI
         Dim buttons As List(Of Button) = box.Controls.OfType(Of Button).ToList()
         Dim button As Button = buttons.FirstOrDefault(Function(b) b.Text = answer)
         If button Is Nothing Then
-            box.Controls.Cast(Of Control).First(Function(c) TypeOf c Is TextBox OrElse c.GetType() Is GetType(ComboBox)).Text = answer
+            box.Controls.Cast(Of Control).First(Function(c) TypeOf c Is TextBox OrElse TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = answer
             button = buttons.First(Function(b) {"OK", "Open", "Save"}.Contains(b.Text))
         End If
         button.PerformClick()
