@@ -1,16 +1,6 @@
 ' File > Save To Webserver and the Images menu, against the FTP server that tests/run starts.
 Public Class ImageTests
 
-    Private Shared ReadOnly Server As String = Environment.GetEnvironmentVariable("FTP_ROOT")
-
-    ' A new image file of the given name, in a folder of its own.
-    Public Shared Function NewImage(ByVal name As String) As String
-        Dim image As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), name)
-        Directory.CreateDirectory(Path.GetDirectoryName(image))
-        File.WriteAllBytes(image, {71, 73, 70})
-        Return image
-    End Function
-
     <Fact>
     Public Sub SaveToWebserverUploadsTheLocalImagesAndThePage()
         Dim image As String = NewImage("page.gif")

@@ -1,13 +1,15 @@
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
-Imports vbNet_Example
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Shows Form1 as the program does, on a UI thread of its own, and answers the boxes and dialogs
 ' that it opens as a user would.
 Module UI
+
+    ' The folder that the FTP server serves.
+    Public ReadOnly Server As String = Environment.GetEnvironmentVariable("FTP_ROOT")
 
     ' What each answered box or dialog said: its message, or else its title.
     Public Shown As New List(Of String)
@@ -19,12 +21,18 @@ Module UI
         Dim thread As New Thread(
             Sub()
                 Dim pending As New Queue(Of String)(answers)
-                Dim answered As Form = Nothing
-                Using form As New Form1, timer As New Windows.Forms.Timer With {.Interval = 100}
+                Dim seen As Form = Nothing, answered As Form = Nothing
+                Using form As New Form1, timer As New Windows.Forms.Timer With {.Interval = 300}
                     AddHandler timer.Tick,
                         Sub()
                             Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f IsNot form AndAlso f IsNot answered)
                             If box Is Nothing OrElse pending.Count = 0 Then Return
+                            ' A box is answered on the tick after it opened: closing Mono's file
+                            ' dialog while it still makes thumbnails deadlocks.
+                            If box IsNot seen Then
+                                seen = box
+                                Return
+                            End If
                             answered = box
                             Answer(box, pending.Dequeue())
                         End Sub
@@ -67,5 +75,13 @@ Module UI
     Public Sub SelectText(ByVal form As Form1, ByVal text As String)
         Editor(form).Select(form.AxHTMLed1.DocumentHTML.IndexOf(text), text.Length)
     End Sub
+
+    ' A new image file of the given name, in a folder of its own.
+    Public Function NewImage(ByVal name As String) As String
+        Dim image As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), name)
+        Directory.CreateDirectory(Path.GetDirectoryName(image))
+        File.WriteAllBytes(image, {71, 73, 70})
+        Return image
+    End Function
 
 End Module
