@@ -66,6 +66,7 @@ Namespace AxrmpHTML
         Private current As Integer
         Private restoring As Boolean
         Private Shared words As HashSet(Of String)
+        Private Const HtmlFiles As String = "HTML files|*.htm;*.html|All files|*.*"
 
         Public Sub New()
             Controls.Add(box)
@@ -191,7 +192,7 @@ Namespace AxrmpHTML
         End Sub
 
         Public Sub Open_document()
-            Using dialog As New OpenFileDialog With {.Filter = "HTML files|*.htm;*.html|All files|*.*"}
+            Using dialog As New OpenFileDialog With {.Filter = HtmlFiles}
                 If dialog.ShowDialog() = DialogResult.OK Then DocumentHTML = File.ReadAllText(dialog.FileName)
             End Using
         End Sub
@@ -199,7 +200,7 @@ Namespace AxrmpHTML
         ' With no file name, or when asked to, a dialog asks where to save.
         Public Sub Save_document(Optional ByVal fileName As String = "", Optional ByVal showDialog As Boolean = True)
             If fileName = "" OrElse showDialog Then
-                Using dialog As New SaveFileDialog With {.Filter = "HTML files|*.htm;*.html|All files|*.*", .FileName = fileName}
+                Using dialog As New SaveFileDialog With {.Filter = HtmlFiles, .FileName = fileName}
                     If dialog.ShowDialog() <> DialogResult.OK Then Return
                     fileName = dialog.FileName
                 End Using
