@@ -223,7 +223,7 @@ Partial Public Class Form1
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         ' The two strings wrap the selection as an opening and a closing tag, so they must stay a
         ' matching pair.
-        AxHTMLed1.FormatSelection("<SPAN style=" & Chr(34) & "color=green" & Chr(34) & ">", "</SPAN>")
+        AxHTMLed1.FormatSelection("<SPAN style=" & Chr(34) & "color:green" & Chr(34) & ">", "</SPAN>")
     End Sub
 
 #End Region

@@ -130,7 +130,7 @@ Public Class EditorTests
                 form.AxHTMLed1.DocumentHTML = "a b c"
                 SelectText(form, "b")
                 form.MenuItem6.PerformClick()
-                Assert.Equal("a <SPAN style=""color=green"">b</SPAN> c", form.AxHTMLed1.DocumentHTML)
+                Assert.Equal("a <SPAN style=""color:green"">b</SPAN> c", form.AxHTMLed1.DocumentHTML)
             End Sub)
     End Sub
 
