@@ -41,7 +41,7 @@ Partial Class Form1
     Friend WithEvents mnuEditRedo As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOptLock As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOptSpellCheck As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuOptImgUploadFalg As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOptImgUploadFlag As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOptImgInsertNoFTP As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOptImgUploadAllLocal As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSelAsText As System.Windows.Forms.MenuItem
@@ -74,7 +74,7 @@ Partial Class Form1
         Me.MenuItem3 = New System.Windows.Forms.MenuItem
         Me.mnuOptLock = New System.Windows.Forms.MenuItem
         Me.MenuItem16 = New System.Windows.Forms.MenuItem
-        Me.mnuOptImgUploadFalg = New System.Windows.Forms.MenuItem
+        Me.mnuOptImgUploadFlag = New System.Windows.Forms.MenuItem
         Me.mnuOptImgInsertNoFTP = New System.Windows.Forms.MenuItem
         Me.mnuOptImgUploadAllLocal = New System.Windows.Forms.MenuItem
         Me.MenuItem17 = New System.Windows.Forms.MenuItem
@@ -196,13 +196,13 @@ Partial Class Form1
         'MenuItem16
         '
         Me.MenuItem16.Index = 1
-        Me.MenuItem16.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOptImgUploadFalg, Me.mnuOptImgInsertNoFTP, Me.mnuOptImgUploadAllLocal})
+        Me.MenuItem16.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOptImgUploadFlag, Me.mnuOptImgInsertNoFTP, Me.mnuOptImgUploadAllLocal})
         Me.MenuItem16.Text = "Images"
         '
-        'mnuOptImgUploadFalg
+        'mnuOptImgUploadFlag
         '
-        Me.mnuOptImgUploadFalg.Index = 0
-        Me.mnuOptImgUploadFalg.Text = "Always Upload Images"
+        Me.mnuOptImgUploadFlag.Index = 0
+        Me.mnuOptImgUploadFlag.Text = "Always Upload Images"
         '
         'mnuOptImgInsertNoFTP
         '

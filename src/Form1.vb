@@ -174,10 +174,10 @@ Partial Public Class Form1
         AxHTMLed1.SpellCheck()
     End Sub
 
-    Private Sub mnuOptImgUploadFalg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptImgUploadFalg.Click
+    Private Sub mnuOptImgUploadFlag_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptImgUploadFlag.Click
         AxHTMLed1.UploadImages() = Not AxHTMLed1.UploadImages
         ' Unlike the lock item, Checked here mirrors the property directly.
-        mnuOptImgUploadFalg.Checked() = AxHTMLed1.UploadImages
+        mnuOptImgUploadFlag.Checked() = AxHTMLed1.UploadImages
     End Sub
 
     Private Sub mnuOptImgInsertNoFTP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptImgInsertNoFTP.Click

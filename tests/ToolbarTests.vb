@@ -31,8 +31,8 @@ Public Class ToolbarTests
     <Fact>
     Public Sub AlwaysUploadImagesSendsTheToolbarsImagesAtOnce()
         Run(Sub(form)
-                form.mnuOptImgUploadFalg.PerformClick()
-                Assert.True(form.mnuOptImgUploadFalg.Checked)
+                form.mnuOptImgUploadFlag.PerformClick()
+                Assert.True(form.mnuOptImgUploadFlag.Checked)
                 form.AxHTMLed1.DocumentHTML = ""
                 Click(form, "image")
                 Assert.Equal("<IMG src=""http://htmleditor.example/sample/up.gif"">", form.AxHTMLed1.DocumentHTML)
@@ -44,9 +44,9 @@ Public Class ToolbarTests
     <Fact>
     Public Sub WithTheUploadFlagOffTheImageButtonInsertsLocally()
         Run(Sub(form)
-                form.mnuOptImgUploadFalg.PerformClick()
-                form.mnuOptImgUploadFalg.PerformClick()
-                Assert.False(form.mnuOptImgUploadFalg.Checked)
+                form.mnuOptImgUploadFlag.PerformClick()
+                form.mnuOptImgUploadFlag.PerformClick()
+                Assert.False(form.mnuOptImgUploadFlag.Checked)
                 form.AxHTMLed1.DocumentHTML = ""
                 Click(form, "image")
                 Assert.Equal("<IMG src=""" & Path.Combine(Application.StartupPath, "down.gif") & """>", form.AxHTMLed1.DocumentHTML)
