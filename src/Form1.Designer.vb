@@ -29,7 +29,7 @@ Partial Class Form1
     Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem16 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem17 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem22 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuExit As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem25 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuOpenSegment As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSaveToFile As System.Windows.Forms.MenuItem
@@ -50,7 +50,7 @@ Partial Class Form1
     Friend WithEvents mnuSelInsBefore As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSelInsAfter As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSelFormatSpan As System.Windows.Forms.MenuItem
     Friend WithEvents AxHTMLed1 As AxrmpHTML.AxHTMLed
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
@@ -63,7 +63,7 @@ Partial Class Form1
         Me.mnuSaveToFile = New System.Windows.Forms.MenuItem
         Me.mnuSaveToWebServer = New System.Windows.Forms.MenuItem
         Me.MenuItem8 = New System.Windows.Forms.MenuItem
-        Me.MenuItem22 = New System.Windows.Forms.MenuItem
+        Me.mnuExit = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.mnuEditCut = New System.Windows.Forms.MenuItem
         Me.mnuEditCopy = New System.Windows.Forms.MenuItem
@@ -87,7 +87,7 @@ Partial Class Form1
         Me.mnuSelInsBefore = New System.Windows.Forms.MenuItem
         Me.mnuSelInsAfter = New System.Windows.Forms.MenuItem
         Me.MenuItem5 = New System.Windows.Forms.MenuItem
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.mnuSelFormatSpan = New System.Windows.Forms.MenuItem
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.AxHTMLed1 = New AxrmpHTML.AxHTMLed
         Me.Panel1.SuspendLayout()
@@ -113,7 +113,7 @@ Partial Class Form1
         'MenuItem1
         '
         Me.MenuItem1.Index = 0
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpenSegment, Me.mnuSaveToFile, Me.mnuSaveToWebServer, Me.MenuItem8, Me.MenuItem22})
+        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpenSegment, Me.mnuSaveToFile, Me.mnuSaveToWebServer, Me.MenuItem8, Me.mnuExit})
         Me.MenuItem1.Text = "File"
         '
         'mnuOpenSegment
@@ -136,10 +136,10 @@ Partial Class Form1
         Me.MenuItem8.Index = 3
         Me.MenuItem8.Text = "-"
         '
-        'MenuItem22
+        'mnuExit
         '
-        Me.MenuItem22.Index = 4
-        Me.MenuItem22.Text = "Exit"
+        Me.mnuExit.Index = 4
+        Me.mnuExit.Text = "Exit"
         '
         'MenuItem2
         '
@@ -227,7 +227,7 @@ Partial Class Form1
         'MenuItem4
         '
         Me.MenuItem4.Index = 3
-        Me.MenuItem4.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSelAsText, Me.mnuSelAsHTML, Me.MenuItem25, Me.MenuItem5, Me.MenuItem6})
+        Me.MenuItem4.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSelAsText, Me.mnuSelAsHTML, Me.MenuItem25, Me.MenuItem5, Me.mnuSelFormatSpan})
         Me.MenuItem4.Text = "Selection"
         '
         'mnuSelAsText
@@ -266,10 +266,10 @@ Partial Class Form1
         Me.MenuItem5.Index = 3
         Me.MenuItem5.Text = "-"
         '
-        'MenuItem6
+        'mnuSelFormatSpan
         '
-        Me.MenuItem6.Index = 4
-        Me.MenuItem6.Text = "Format Selection as SPAN"
+        Me.mnuSelFormatSpan.Index = 4
+        Me.mnuSelFormatSpan.Text = "Format Selection as SPAN"
         '
         'Panel1
         '

@@ -131,7 +131,7 @@ Partial Public Class Form1
     ''' End stops the program at once, without raising the form's Closed event, so the Dispose call
     ''' in Form1_Closed does not run when leaving this way.
     ''' </summary>
-    Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         End
     End Sub
 
@@ -220,7 +220,7 @@ Partial Public Class Form1
         AxHTMLed1.InsertAtCursor("<A href=" & Chr(34) & Chr(34) & " style=" & Chr(34) & "color=BLUE" & Chr(34) & ">MAILMERGEFIELD</A>", rmpHTML.ed_InsertType.ed_SELECTION_AFTER)
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+    Private Sub mnuSelFormatSpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelFormatSpan.Click
         ' The two strings wrap the selection as an opening and a closing tag, so they must stay a
         ' matching pair.
         AxHTMLed1.FormatSelection("<SPAN style=" & Chr(34) & "color:green" & Chr(34) & ">", "</SPAN>")

@@ -75,7 +75,7 @@ Public Class EditorTests
                 form.mnuOptLock.PerformClick()
                 Assert.True(form.mnuOptLock.Checked)
                 Assert.True(Editor(form).ReadOnly)
-                For Each command As MenuItem In {form.mnuEditCut, form.mnuEditPaste, form.mnuSelInsReplace, form.MenuItem6}
+                For Each command As MenuItem In {form.mnuEditCut, form.mnuEditPaste, form.mnuSelInsReplace, form.mnuSelFormatSpan}
                     command.PerformClick()
                 Next
                 Assert.Equal("<B>one</B>", form.AxHTMLed1.DocumentHTML)
@@ -129,7 +129,7 @@ Public Class EditorTests
         Run(Sub(form)
                 form.AxHTMLed1.DocumentHTML = "a b c"
                 SelectText(form, "b")
-                form.MenuItem6.PerformClick()
+                form.mnuSelFormatSpan.PerformClick()
                 Assert.Equal("a <SPAN style=""color:green"">b</SPAN> c", form.AxHTMLed1.DocumentHTML)
             End Sub)
     End Sub
